@@ -23,7 +23,7 @@ Module Start
         SEKantenSet.dtEdges = New DataTable
         SEKantenSet.dtFiltered = New DataTable
         SEKantenSet.bsEdges = New BindingSource
-        Registry.CurrentUser.CreateSubKey(SEKantenSet.sAppReg).SetValue("LizenzID", "vm 1 2 3 4 5")
+        Registry.CurrentUser.CreateSubKey(SEKantenSet.sAppReg).SetValue("LizenzID", "PC 1 2 3 4 5")
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
         lstMeldungen.Clear()
         tmrMeldung = New Timer With {.Interval = 100, .Enabled = True}
