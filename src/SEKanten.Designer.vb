@@ -441,7 +441,7 @@ Partial Class SEKanten
         Me.chkDoppel.Padding = New System.Windows.Forms.Padding(4)
         Me.chkDoppel.Size = New System.Drawing.Size(122, 57)
         Me.chkDoppel.TabIndex = 3
-        Me.chkDoppel.Text = "nur einmali anzeigen"
+        Me.chkDoppel.Text = "nur einmalig anzeigen"
         Me.chkDoppel.UseVisualStyleBackColor = False
         '
         'ttGerman

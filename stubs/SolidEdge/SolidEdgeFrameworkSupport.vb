@@ -72,6 +72,16 @@ Namespace SolidEdgeFrameworkSupport
         End Sub
     End Class
 
+    ''' <summary>Stand-in helper: the collections of corner annotations and balloons.</summary>
+    Public Class Symbole(Of T As {Symbol, New})
+        Inherits Liste(Of T)
+
+        ' The new item's terminator lies on the target point.
+        Public Function AddByTerminator(Target As Point2d, x As Double, y As Double, z As Double, TerminatorKey As Boolean) As T
+            Return NeuesElement(Target.x, Target.y)
+        End Function
+    End Class
+
     Public Class CornerAnnotation
         Inherits Symbol
 
@@ -156,12 +166,7 @@ Namespace SolidEdgeFrameworkSupport
     End Class
 
     Public Class CornerAnnotations
-        Inherits Liste(Of CornerAnnotation)
-
-        ' The new item's terminator lies on the target point.
-        Public Function AddByTerminator(Target As Point2d, x As Double, y As Double, z As Double, TerminatorKey As Boolean) As CornerAnnotation
-            Return NeuesElement(Target.x, Target.y)
-        End Function
+        Inherits Symbole(Of CornerAnnotation)
     End Class
 
     Public Class Balloon
@@ -186,12 +191,7 @@ Namespace SolidEdgeFrameworkSupport
     End Class
 
     Public Class Balloons
-        Inherits Liste(Of Balloon)
-
-        ' The new item's terminator lies on the target point.
-        Public Function AddByTerminator(Target As Point2d, x As Double, y As Double, z As Double, TerminatorKey As Boolean) As Balloon
-            Return NeuesElement(Target.x, Target.y)
-        End Function
+        Inherits Symbole(Of Balloon)
     End Class
 
     Public Class Point2d
