@@ -111,12 +111,20 @@ Namespace SolidEdgeFramework
 
         Public Property Name As String
             Get
-                Return Knoten.GetAttribute("name")
+                Return Wert("name")
             End Get
             Set(value As String)
-                Knoten.SetAttribute("name", value)
+                SetzeWert("name", value)
             End Set
         End Property
+
+        Friend Function Wert(sName As String) As String
+            Return Knoten.GetAttribute(sName)
+        End Function
+
+        Friend Sub SetzeWert(sName As String, sWert As String)
+            Knoten.SetAttribute(sName, sWert)
+        End Sub
 
         Friend Function Zahl(sName As String) As Double
             Return Zahl(Knoten, sName)

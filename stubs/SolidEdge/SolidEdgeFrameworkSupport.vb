@@ -33,10 +33,10 @@ Namespace SolidEdgeFrameworkSupport
 
         Public Property Layer As String
             Get
-                Return Knoten.GetAttribute("Layer")
+                Return Wert("Layer")
             End Get
             Set(value As String)
-                Knoten.SetAttribute("Layer", value)
+                SetzeWert("Layer", value)
             End Set
         End Property
 
@@ -49,14 +49,6 @@ Namespace SolidEdgeFrameworkSupport
         ' Width and height of the text, in text heights.
         Friend MustOverride Function Textbreite() As Double
         Friend MustOverride Function Textzeilen() As Double
-
-        Friend Function Wert(sName As String) As String
-            Return Knoten.GetAttribute(sName)
-        End Function
-
-        Friend Sub SetzeWert(sName As String, sWert As String)
-            Knoten.SetAttribute(sName, sWert)
-        End Sub
 
         ''' <summary>The box around the terminator (x, y), the vertices and the text, which starts at the last point.</summary>
         Public Sub Range(ByRef x1 As Double, ByRef y1 As Double, ByRef x2 As Double, ByRef y2 As Double)
@@ -145,10 +137,10 @@ Namespace SolidEdgeFrameworkSupport
         End Property
 
         Public Sub AddVertex(x As Double, y As Double, z As Double)
-            Dim oVertex As XmlElement = Knoten.OwnerDocument.CreateElement("Vertex")
-            oVertex.SetAttribute("x", XmlConvert.ToString(x))
-            oVertex.SetAttribute("y", XmlConvert.ToString(y))
-            Knoten.AppendChild(oVertex)
+            Dim oVertex = Neu(Of Element)(Knoten.OwnerDocument.CreateElement("Vertex"))
+            oVertex.Setze("x", x)
+            oVertex.Setze("y", y)
+            Knoten.AppendChild(oVertex.Knoten)
         End Sub
 
         ' The symbol, then the widest value; the upper and lower values stand on two lines.
