@@ -54,11 +54,18 @@ Namespace System.Management
         End Function
 
         ' Family, model and stepping of the first processor in /proc/cpuinfo, as hexadecimal digits.
+        ' An Arm machine lacks these lines: there implementer, variant, part and revision (hexadecimal).
         Private Shared Function ProzessorID() As String
             Dim sCpu As String = File.ReadAllText("/proc/cpuinfo")
+            Dim sFelder() As String = {"cpu family", "model", "stepping"}
+            Dim iBasis As Integer = 10
+            If Not Regex.IsMatch(sCpu, "^cpu family\s*:", RegexOptions.Multiline) Then
+                sFelder = {"CPU implementer", "CPU variant", "CPU part", "CPU revision"}
+                iBasis = 16
+            End If
             Dim sID As String = ""
-            For Each sFeld As String In {"cpu family", "model", "stepping"}
-                sID &= CInt(Regex.Match(sCpu, "^" & sFeld & "\s*:\s*(\d+)", RegexOptions.Multiline).Groups(1).Value).ToString("X4")
+            For Each sFeld As String In sFelder
+                sID &= Convert.ToUInt32(Regex.Match(sCpu, "^" & sFeld & "\s*:\s*(\w+)", RegexOptions.Multiline).Groups(1).Value, iBasis).ToString("X4")
             Next
             Return sID
         End Function
