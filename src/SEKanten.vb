@@ -57,6 +57,7 @@ Public Class SEKanten
                                     Application.ProductName & vbCrLf &
                                     "is no draft document!", "ERROR",
                                     MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                    End
                 Else
                     MessageBox.Show("ACHTUNG: aktuelles Dokument" & vbCrLf &
                                     SolidEdge.objSEdoc.Name & vbCrLf &
@@ -567,8 +568,8 @@ Public Class SEKanten
             ' The gap and the comma height are halved from here on, for example from 7 to 3.5.
             SEKantenSet.dx /= 2
             SEKantenSet.xP -= SEKantenSet.dx
-            ' Row i - 1 of the grid becomes one symbol followed by a comma. The number of rows
-            ' written is always the row count of dtFiltered.
+            ' Row i - 1 of the grouped rows becomes one symbol followed by a comma. The number of
+            ' rows written is always the row count of dtFiltered.
             For i = 1 To SEKantenSet.dtFiltered.Rows.Count
                 NeuesKS(i - 1)
                 NeuerText(",", SEKantenSet.yP + SEKantenSet.dy * 0.5)
@@ -616,8 +617,9 @@ Public Class SEKanten
     End Sub
 
     ''' <summary>
-    ''' iZ is a grid row index. Grid columns 2 to 5 are Vertikal, Ober, Unter and Horizontal. Values
-    ''' come from the rows as currently displayed, so they follow the grid's sort order.
+    ''' iZ is a row index of the grouped rows (dtFiltered.DefaultView, as the grid shows them with
+    ''' chkDoppel checked). Columns 2 to 5 are Vertikal, Ober, Unter and Horizontal. Values follow
+    ''' the grouped view's sort order, also while the grid lists every occurrence.
     ''' </summary>
     Private Sub NeuesKS(iZ As Integer)
 
@@ -632,10 +634,10 @@ Public Class SEKanten
             ' point.
             .AddVertex((SEKantenSet.xP + SEKantenSet.dy), (SEKantenSet.yP + SEKantenSet.dy), 0)
             ' Empty cells are skipped, so those values stay at the new symbol's defaults.
-            If dgvEdges(2, iZ).FormattedValue <> "" Then .Direction1Tolerance = dgvEdges(2, iZ).FormattedValue
-            If dgvEdges(3, iZ).FormattedValue <> "" Then .UpperToleranceForEnhancedSymbol = dgvEdges(3, iZ).FormattedValue
-            If dgvEdges(4, iZ).FormattedValue <> "" Then .LowerToleranceForEnhancedSymbol = dgvEdges(4, iZ).FormattedValue
-            If dgvEdges(5, iZ).FormattedValue <> "" Then .Direction2Tolerance = dgvEdges(5, iZ).FormattedValue
+            If SEKantenSet.dtFiltered.DefaultView(iZ)(2) <> "" Then .Direction1Tolerance = SEKantenSet.dtFiltered.DefaultView(iZ)(2)
+            If SEKantenSet.dtFiltered.DefaultView(iZ)(3) <> "" Then .UpperToleranceForEnhancedSymbol = SEKantenSet.dtFiltered.DefaultView(iZ)(3)
+            If SEKantenSet.dtFiltered.DefaultView(iZ)(4) <> "" Then .LowerToleranceForEnhancedSymbol = SEKantenSet.dtFiltered.DefaultView(iZ)(4)
+            If SEKantenSet.dtFiltered.DefaultView(iZ)(5) <> "" Then .Direction2Tolerance = SEKantenSet.dtFiltered.DefaultView(iZ)(5)
             SolidEdge.objBlock.DefaultView.Points2d.Item(SolidEdge.objBlock.DefaultView.Points2d.Count).Delete()
             ' This is the same box handling as in NeuerText: x(2) becomes the right edge of this
             ' symbol.

@@ -42,6 +42,11 @@ Public Class SchreibenTests
             Rufe(frm, "SchreibeCorner")
             Assert.Equal(oBlock.OuterXml, Zeichnung().SelectSingleNode("/Document/Block[@name='Kantensymbole']").OuterXml)
             Assert.Equal(1, Zeichnung().SelectNodes("//Layer[@name='Kantensymbole']").Count)
+
+            ' With every occurrence listed in the grid, the block still gets each symbol once.
+            Rufe(frm.chkDoppel, "OnClick", EventArgs.Empty)
+            Rufe(frm, "SchreibeCorner")
+            Assert.Equal("( /0,2/0,1/ , -0,3/// , ///+0,5 )", Liste(Zeichnung().SelectSingleNode("/Document/Block[@name='Kantensymbole']")))
         Finally
             Beende(frm)
         End Try
