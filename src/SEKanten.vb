@@ -633,11 +633,12 @@ Public Class SEKanten
             ' This second vertex puts the leader end dy to the right of and dy above the start
             ' point.
             .AddVertex((SEKantenSet.xP + SEKantenSet.dy), (SEKantenSet.yP + SEKantenSet.dy), 0)
-            ' Empty cells are skipped, so those values stay at the new symbol's defaults.
-            If SEKantenSet.dtFiltered.DefaultView(iZ)(2) <> "" Then .Direction1Tolerance = SEKantenSet.dtFiltered.DefaultView(iZ)(2)
-            If SEKantenSet.dtFiltered.DefaultView(iZ)(3) <> "" Then .UpperToleranceForEnhancedSymbol = SEKantenSet.dtFiltered.DefaultView(iZ)(3)
-            If SEKantenSet.dtFiltered.DefaultView(iZ)(4) <> "" Then .LowerToleranceForEnhancedSymbol = SEKantenSet.dtFiltered.DefaultView(iZ)(4)
-            If SEKantenSet.dtFiltered.DefaultView(iZ)(5) <> "" Then .Direction2Tolerance = SEKantenSet.dtFiltered.DefaultView(iZ)(5)
+            ' Empty values are skipped, so those values stay at the new symbol's defaults.
+            Dim drvKS As DataRowView = SEKantenSet.dtFiltered.DefaultView(iZ)
+            If drvKS(2) <> "" Then .Direction1Tolerance = drvKS(2)
+            If drvKS(3) <> "" Then .UpperToleranceForEnhancedSymbol = drvKS(3)
+            If drvKS(4) <> "" Then .LowerToleranceForEnhancedSymbol = drvKS(4)
+            If drvKS(5) <> "" Then .Direction2Tolerance = drvKS(5)
             SolidEdge.objBlock.DefaultView.Points2d.Item(SolidEdge.objBlock.DefaultView.Points2d.Count).Delete()
             ' This is the same box handling as in NeuerText: x(2) becomes the right edge of this
             ' symbol.
