@@ -668,14 +668,14 @@ Public Class SEKanten
         If e.RowIndex >= 0 Then
             ' Filtered rows keep the sheet and name of their first occurrence, so a click works in
             ' both views.
-            Dim iD As String = dgvEdges.Item("SysName", e.RowIndex).Value
-            Dim iSh As String = dgvEdges.Item("Blatt", e.RowIndex).Value
+            Dim sSysName As String = dgvEdges.Item("SysName", e.RowIndex).Value
+            Dim sBlatt As String = dgvEdges.Item("Blatt", e.RowIndex).Value
 
             SolidEdge.objApp.ScreenUpdating = False
             SolidEdge.objDftDoc.SelectSet.RemoveAll
             ' The symbol is looked up on the active sheet, so its sheet has to be activated first.
-            If SolidEdge.objDftDoc.ActiveSheet.Name <> iSh Then SolidEdge.objDftDoc.Sheets.Item(iSh).Activate
-            SEKantenSet.objCA0 = SolidEdge.objDftDoc.ActiveSheet.CornerAnnotations.item(iD)
+            If SolidEdge.objDftDoc.ActiveSheet.Name <> sBlatt Then SolidEdge.objDftDoc.Sheets.Item(sBlatt).Activate
+            SEKantenSet.objCA0 = SolidEdge.objDftDoc.ActiveSheet.CornerAnnotations.item(sSysName)
             SolidEdge.objDftDoc.SelectSet.Add(SEKantenSet.objCA0)
             SolidEdge.objApp.ScreenUpdating = True
         End If
