@@ -175,7 +175,7 @@ Public Class SEKanten
                 AddHandler CType(oStep, TextBox).Click, AddressOf Textfeld_Click
                 AddHandler CType(oStep, TextBox).DoubleClick, AddressOf Textfeld_Click
                 AddHandler CType(oStep, TextBox).Enter, AddressOf Textfeld_Click
-                AddHandler CType(oStep, TextBox).Leave, AddressOf Textfeld_Changed
+                AddHandler CType(oStep, TextBox).Leave, AddressOf Textfeld_Leave
             End If
         Next
         ttGerman.SetToolTip(btnSchreiben, "Es werden alle aufgelisteten Kantensymbole in den Block für Kanten eingetragen!")
@@ -456,7 +456,7 @@ Public Class SEKanten
         Next
     End Function
 
-    Private Sub chkDoppel_CheckedChanged(sender As Object, e As EventArgs) Handles chkDoppel.CheckStateChanged
+    Private Sub chkDoppel_CheckStateChanged(sender As Object, e As EventArgs) Handles chkDoppel.CheckStateChanged
         ' The checkbox can change before the grid is bound. In that case there is nothing to
         ' switch.
         If dgvEdges.DataSource Is Nothing Then Exit Sub
@@ -697,7 +697,7 @@ Public Class SEKanten
     ''' fields 2 and 3 together, or field 4 alone. A non-empty entry clears the other groups. For
     ''' example, typing into txtAussen1 empties txtAussen2 to txtAussen4.
     ''' </summary>
-    Private Sub Textfeld_Changed(sender As Object, e As EventArgs)
+    Private Sub Textfeld_Leave(sender As Object, e As EventArgs)
         Dim sName As String = CType(sender, TextBox).Name
         If sName = txtAussen1.Name Then
             If txtAussen1.Text <> "" Then
