@@ -212,7 +212,7 @@ Public Class SEKanten
         dtc = SEKantenSet.dtEdges.Columns
         dtc.Add("ID")
         ' Nr is an Int32, so the grid sorts it numerically rather than as text.
-        dtc.Add("Nr", Type.GetType("System.Int32"))
+        dtc.Add("Nr", GetType(Integer))
         dtc.Add("Vertikal")
         dtc.Add("Ober")
         dtc.Add("Unter")
@@ -223,7 +223,7 @@ Public Class SEKanten
 
         dtcF = SEKantenSet.dtFiltered.Columns
         dtcF.Add("ID")
-        dtcF.Add("Nr", Type.GetType("System.Int32"))
+        dtcF.Add("Nr", GetType(Integer))
         dtcF.Add("Vertikal")
         dtcF.Add("Ober")
         dtcF.Add("Unter")
