@@ -632,7 +632,7 @@ Public Class SEKanten
             .Style.DrivenColor = SEKantenSet.objCA1.Style.DrivenColor
             ' This second vertex puts the leader end dy to the right of and dy above the start
             ' point.
-            .AddVertex((SEKantenSet.xP + SEKantenSet.dy), (SEKantenSet.yP + SEKantenSet.dy), 0)
+            .AddVertex(SEKantenSet.xP + SEKantenSet.dy, SEKantenSet.yP + SEKantenSet.dy, 0)
             ' Empty values are skipped, so those values stay at the new symbol's defaults.
             Dim drvKS As DataRowView = SEKantenSet.dtFiltered.DefaultView(iZ)
             If drvKS(2) <> "" Then .Direction1Tolerance = drvKS(2)
